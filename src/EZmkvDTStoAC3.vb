@@ -88,7 +88,8 @@ Public Class EZmkvDTStoAC3
         Try
             'run the ProcessPath using the Shell Command
             With New Process
-                .StartInfo.FileName = ProcessPath
+                .StartInfo.FileName = "cmd"
+                .StartInfo.Arguments = "/c " + ProcessPath
                 .StartInfo.WindowStyle = ProcessWindowStyle.Normal
                 .Start()
                 'wait until the process is finished before continuing
@@ -376,7 +377,7 @@ Public Class EZmkvDTStoAC3
                             sw.Close()
                         End Using
 
-                        convertpath = "convert.bat > temp.txt"
+                        convertpath = "cmd /c convert.bat > temp.txt"
                         ' Shell does not wait for the batch to finish, so the fixed 5000 ms sleep
                         ' is all that lets temp.txt be written before it is read.
                         Shell(convertpath, AppWinStyle.Hide)
@@ -415,7 +416,7 @@ Public Class EZmkvDTStoAC3
 
                                 sw.Close()
                             End Using
-                            Shell("convert.bat", AppWinStyle.Hide)
+                            Shell("cmd /c convert.bat", AppWinStyle.Hide, True)
                             'Kill us off and remove junk 
                             CleanUp()
                             Dim FileEx As System.IO.FileInfo
