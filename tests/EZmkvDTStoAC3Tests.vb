@@ -19,13 +19,12 @@ Public Class EZmkvDTStoAC3Tests
     ''' <summary>
     ''' Shows the form as the program does, in a folder whose properties.txt holds these lines.
     ''' </summary>
-    Private Function Start(ParamArray lines As String()) As EZmkvDTStoAC3
+    Private Sub Start(ParamArray lines As String())
         Environment.CurrentDirectory = Work
         If lines.Length > 0 Then File.WriteAllLines("properties.txt", lines)
         Window = New EZmkvDTStoAC3()
         Window.Show()
-        Return Window
-    End Function
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Window?.Dispose()
