@@ -18,7 +18,7 @@ Public Class EZmkvDTStoAC3
     Const MAX_PATH As Integer = 260
 
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
  ''' <summary>
  ''' Used to turn paths into short 8.3 form, so that they can be placed in batch command lines.
@@ -137,7 +137,7 @@ Public Class EZmkvDTStoAC3
 
             For Each FullName In FileNames
                 Len1 = Len(FullName)
-                Len2 = Len1 - Len(FolderName) - 1
+                Len2 = Len1 - Len(FolderName.TrimEnd(Path.DirectorySeparatorChar)) - 1
                 ListBox1.Items.Add(Strings.Right(FullName, Len2))
                 ListSize = ListSize + 1
 
@@ -186,7 +186,7 @@ Public Class EZmkvDTStoAC3
 
                         For Each FullName In FileNames
                             Len1 = Len(FullName)
-                            Len2 = Len1 - Len(line) - 1
+                            Len2 = Len1 - Len(line.TrimEnd(Path.DirectorySeparatorChar)) - 1
                             ListBox1.Items.Add(Strings.Right(FullName, Len2))
                             ListSize = ListSize + 1
                             ' FolderName is set only when the saved folder holds at least one .mkv
@@ -224,9 +224,7 @@ Public Class EZmkvDTStoAC3
 
     Private Sub BrowseMKVtool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseMKVtool.Click
 
-        FolderBrowserDialog1.ShowDialog()
-
-        If FolderBrowserDialog1.SelectedPath <> Nothing Then
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK And FolderBrowserDialog1.SelectedPath <> Nothing Then
             mkvMergeLoc = FolderBrowserDialog1.SelectedPath
             TextBox1.Text = mkvMergeLoc
 
@@ -236,9 +234,7 @@ Public Class EZmkvDTStoAC3
 
     Private Sub Browsedts2ac3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Browsedts2ac3.Click
 
-        FolderBrowserDialog1.ShowDialog()
-
-        If FolderBrowserDialog1.SelectedPath <> Nothing Then
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK And FolderBrowserDialog1.SelectedPath <> Nothing Then
             dts2ac3Loc = FolderBrowserDialog1.SelectedPath
             TextBox2.Text = dts2ac3Loc
 
@@ -317,11 +313,11 @@ Public Class EZmkvDTStoAC3
                 'String manip for file names
                 FileName = ListBox1.Items(i).ToString()
 
-                ' The test ignores case, but Replace only swaps an exact "DTS". The Else branch
+                ' The test and Replace both ignore case. The Else branch
                 ' drops the trailing "mkv" and appends "ac3.mkv", so "film.mkv" becomes
                 ' "film.ac3.mkv".
                 If UCase(FileName) Like "*DTS*" Then
-                    NFileName = NewFolderName + "\" + Replace(FileName, "DTS", "AC3")
+                    NFileName = NewFolderName + "\" + Replace(FileName, "DTS", "AC3", Compare:=CompareMethod.Text)
                 Else
                     NFileName = NewFolderName + "\" + Strings.Left(FileName, Len(FileName) - 3) + "ac3.mkv"
                 End If
@@ -378,9 +374,8 @@ Public Class EZmkvDTStoAC3
                         End Using
 
                         convertpath = "cmd /c convert.bat > temp.txt"
-                        ' Shell does not wait for the batch to finish, so the fixed 5000 ms sleep
-                        ' is all that lets temp.txt be written before it is read.
-                        Shell(convertpath, AppWinStyle.Hide)
+                        ' Shell waits for the batch to finish, so temp.txt is whole before it is read.
+                        Shell(convertpath, AppWinStyle.Hide, True)
                         Sleep(5000)
 
                         'Now parse the temp.txt
@@ -632,9 +627,7 @@ Public Class EZmkvDTStoAC3
     End Sub
 
     Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        FolderBrowserDialog1.ShowDialog()
-
-        If FolderBrowserDialog1.SelectedPath <> Nothing Then
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK And FolderBrowserDialog1.SelectedPath <> Nothing Then
             delayloc = FolderBrowserDialog1.SelectedPath
             TextBox4.Text = delayloc
         End If

@@ -6,7 +6,7 @@
 #include <sys/stat.h>
 #include <time.h>
 
-void Sleep(int64_t milliseconds)
+void Sleep(uint32_t milliseconds)
 {
     struct timespec t = { milliseconds / 1000, (milliseconds % 1000) * 1000000L };
     while (nanosleep(&t, &t) != 0 && errno == EINTR)

@@ -127,6 +127,11 @@ Public Class EZmkvDTStoAC3Tests
         Start(saved(0), saved(1), saved(2), "", saved(4))
         Assert.Empty(Items())
         Assert.Equal(saved(4), Window.TextBox3.Text)
+        Window.Dispose()
+
+        ' A saved folder that ends in a separator, as a drive root does, lists whole names.
+        Start(saved(0), saved(1), saved(2), source & "/", saved(4))
+        Assert.Equal({"a.mkv", "b.mkv"}, Items().OrderBy(Function(name) name))
     End Sub
 
     <Fact>
@@ -138,6 +143,9 @@ Public Class EZmkvDTStoAC3Tests
 
         Click(Window.Load, DialogResult.OK, chosen)
         Assert.Equal(chosen, Window.Label1.Text)
+        Assert.Equal({"c.mkv", "d.mkv"}, Items().OrderBy(Function(name) name))
+
+        Click(Window.Load, DialogResult.OK, chosen & "/")
         Assert.Equal({"c.mkv", "d.mkv"}, Items().OrderBy(Function(name) name))
     End Sub
 
@@ -219,9 +227,14 @@ Public Class EZmkvDTStoAC3Tests
     <Fact>
     Public Sub ConvertToAc3WithOptionsOffDropsSourceAudioAndKeepsSubtitles()
         Dim source = Folder("films")
-        Mkv(source & "/b.DTS.mkv", True)
+        ' "dts" in any case becomes "AC3" in the output's name.
+        Mkv(source & "/b.dts.mkv", True)
         Dim out = Folder("out")
-        Start(Stubs & "/mkvtoolnix", Stubs & "/eac3to", "", source, out)
+        ' A track listing that takes longer than five seconds, as on a slow drive.
+        Dim slow = Folder("slow")
+        Run("cp", "-r """ & Stubs & "/mkvtoolnix/."" """ & slow & """")
+        File.WriteAllText(slow & "/mkvmerge.exe", "#!/bin/sh" & vbLf & "[ ""$1"" = -i ] && sleep 6" & vbLf & "exec """ & Stubs & "/mkvtoolnix/mkvmerge.exe"" ""$@""" & vbLf)
+        Start(slow, Stubs & "/eac3to", "", source, out)
         Window.CheckBox2.Checked = True
 
         Assert.Equal({"Overwrite all files in Conversion Directory?", "Done! I think it worked..."}, Click(Window.Button1, DialogResult.OK))
