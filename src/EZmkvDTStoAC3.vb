@@ -361,7 +361,7 @@ Public Class EZmkvDTStoAC3
                         trackCount = 0
 
                         Dim convertpath As String
-                        Dim iter As String
+                        Dim iter As Integer
                         Dim DTSTrack As Integer
                         iter = 1
                         'do the track id check
@@ -369,7 +369,7 @@ Public Class EZmkvDTStoAC3
                         StrLine = "mkvmerge -i """ + GetShortFileName(FileName) + """"
 
                         Using sw As New StreamWriter("convert.bat")
-                            sw.WriteLine((StrLine))
+                            sw.WriteLine(StrLine)
                             sw.Close()
                         End Using
 
@@ -448,7 +448,7 @@ Public Class EZmkvDTStoAC3
                                     StrLine = "delaycut.exe -out input_fixed.dts input.dts"
                                     'Folling must be done in convert.bat form because there is a focus issue
                                     Using sw As New StreamWriter("convert.bat")
-                                        sw.WriteLine((StrLine))
+                                        sw.WriteLine(StrLine)
                                         sw.WriteLine("del input.dts")
                                         sw.WriteLine("rename input_fixed.dts input.dts")
                                         sw.WriteLine("del convert.bat")
