@@ -112,9 +112,6 @@ Public Class EZmkvDTStoAC3
         Dim Len1 As Integer
         Dim Len2 As Integer
         Dim FullName As String
-        Dim Name As String
-
-        Dim DirSup As String
 
         If Label1.Text <> Nothing Then
             If System.IO.Directory.Exists(Label1.Text) Then
@@ -157,8 +154,6 @@ Public Class EZmkvDTStoAC3
         Dim Len1 As Integer
         Dim Len2 As Integer
         Dim FullName As String
-        Dim Name As String
-        Dim DirSup As String
 
         ' This path is captured at startup, before the conversion changes CurrentDirectory, so
         ' saves go back to the folder the file was read from.
@@ -250,8 +245,6 @@ Public Class EZmkvDTStoAC3
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim i As Integer
-        Dim Len1 As Integer
-        Dim Len2 As Integer
 
         Dim skipped As String
 
