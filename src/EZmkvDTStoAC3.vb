@@ -260,14 +260,14 @@ Public Class EZmkvDTStoAC3
                 TextBox3.Text <> Nothing And _
                 ListSize <> 0 Then
 
-                ' DtoAC3 is True only when Clean DTS is checked and a delaycut path is set.
-                Dim DtoAC3 As Boolean
+                ' cleanDTS is True only when Clean DTS is checked and a delaycut path is set.
+                Dim cleanDTS As Boolean
                 If CheckBox3.Checked Then
                     If TextBox4.Text = Nothing Then
                         MsgBox("In order to clean DTS files, you must set a delaycut path location")
                         Exit Sub
                     Else
-                        DtoAC3 = True
+                        cleanDTS = True
                     End If
                 End If
 
@@ -333,7 +333,7 @@ Public Class EZmkvDTStoAC3
                 mm = mkvMergeLoc + "\mkvmerge.exe"
                 mme = mkvMergeLoc + "\mkvextract.exe"
                 d2a3 = dts2ac3Loc + "\eac3to.exe"
-                If DtoAC3 Then
+                If cleanDTS Then
                     delaycut = delayloc + "\delaycut.exe"
                 End If
 
@@ -346,16 +346,16 @@ Public Class EZmkvDTStoAC3
                         'do the work
 
                         Dim mytext As String
-                        Dim radioRes As Boolean
+                        Dim Track1 As Boolean
                         Dim StrLine As String
                         Dim SubLine As String
-                        Dim trackCount As Integer
+                        Dim DTSTrackID As Integer
                         Dim DTS As Boolean
-                        trackCount = 0
+                        DTSTrackID = 0
 
                         Dim convertpath As String
                         Dim iter As Integer
-                        Dim DTSTrack As Integer
+                        Dim Track1Line As Integer
                         iter = 1
                         'do the track id check
                         Environment.CurrentDirectory = mkvMergeLoc
@@ -377,22 +377,22 @@ Public Class EZmkvDTStoAC3
                         FileOpen(1, btmp, OpenMode.Input)
                         While Not EOF(1)
                             SubLine = LineInput(1)
-                            radioRes = SubLine Like "Track ID 1:*"
-                            If radioRes Then
-                                DTSTrack = iter
+                            Track1 = SubLine Like "Track ID 1:*"
+                            If Track1 Then
+                                Track1Line = iter
                             End If
                             DTS = SubLine Like "T*(A_DTS)"
                             If DTS Then
-                                trackCount = iter
+                                DTSTrackID = iter
 
-                                trackCount = trackCount - DTSTrack + 1
+                                DTSTrackID = DTSTrackID - Track1Line + 1
 
                             End If
                             iter = iter + 1
                         End While
                         FileClose(1)
                         'now who are you going to call if Zero track count?????
-                        If trackCount = 0 Then
+                        If DTSTrackID = 0 Then
                             If skipped = Nothing Then
                                 skipped = ListBox1.Items(i).ToString()
                             ElseIf skipped <> Nothing Then
@@ -412,7 +412,7 @@ Public Class EZmkvDTStoAC3
                             FileEx.Delete()
                         Else
                             ' Extracts the chosen track into input.dts in the mkvtoolnix folder.
-                            StrLine = "mkvextract tracks """ + GetShortFileName(FileName) + """ " + trackCount.ToString + ":input.dts"
+                            StrLine = "mkvextract tracks """ + GetShortFileName(FileName) + """ " + DTSTrackID.ToString + ":input.dts"
                             'The original mkvmerge from the tracks should have worked, but Assassin's Creed
                             'decided to not task it.  Not sure why mkvmerge gives the tracks and what format the 
                             'DTS tracks are , but mkvextract works.
@@ -422,7 +422,7 @@ Public Class EZmkvDTStoAC3
                             End Using
                             mytext = "convert.bat"
                             ShellandWait(mytext)
-                            If DtoAC3 Then
+                            If cleanDTS Then
                                 If System.IO.File.Exists(delaycut) Then
                                     'This should be renamed to fixed dts and moved back to base directory so that it can be 
                                     'converted via the base below.
@@ -531,18 +531,18 @@ Public Class EZmkvDTStoAC3
                             'convert using mkvtoolnix
                             Environment.CurrentDirectory = mkvMergeLoc
 
-                            Dim video As Boolean
+                            Dim keepDTS As Boolean
                             Dim audio As String
 
                             ' Keep DTS unchecked adds -A, which drops every audio track of the
                             ' source.
                             If CheckBox1.CheckState = Windows.Forms.CheckState.Unchecked Then
-                                video = False
+                                keepDTS = False
                             Else
-                                video = True
+                                keepDTS = True
                             End If
 
-                            If video = True Then
+                            If keepDTS = True Then
                                 audio = " "
                             Else
                                 audio = " -A "
